@@ -18,6 +18,31 @@ Partial Public Class EllaTia
 
 #Region "Functional Procedure"
 
+    Private Sub xListInit()
+
+        Dim I As Integer
+
+        ' Every cell gets a value, since its readers call .Value.ToString. Row 0 holds the
+        ' defaults; its address starts as 0.0.0.0 so that Timer1's first tick resolves the
+        ' destinations loaded before FormReady. A channel row starts blank as xListWrite sees it.
+        PingParamList.Rows.Clear()
+        PingParamList.Rows.Add(CheckState.Indeterminate, "", "0.0.0.0", "1000", "64", "1000", "128", CheckState.Unchecked, "-", "", "")
+        PingParamList.Rows(0).HeaderCell.Value = "Default"
+        For I = 1 To MaxCh
+            PingParamList.Rows.Add(CheckState.Unchecked, "", "", "", "", "", "", CheckState.Indeterminate, "", "", "")
+            PingParamList.Rows(I).HeaderCell.Value = Format(I, "00")
+        Next I
+
+        ' The parameters are made once and kept, so a list read while pinging leaves the running
+        ' channels as they are until Ping 準備.
+        For I = 0 To MaxCh
+            If PingParam(I) Is Nothing Then
+                PingParam(I) = New EchoRequest
+            End If
+        Next I
+
+    End Sub
+
     Private Sub xParamSet()
 
         Dim I, K As Integer
@@ -375,8 +400,10 @@ Partial Public Class EllaTia
         End If
 
         'ファイルデータ全体をstring型配列に取り込む
+        ' Read in the CodePage encoding that xListWrite writes; Encoding.Default is not Shift_JIS
+        ' everywhere (under Mono it is UTF-8).
         Try
-            Linedata = System.IO.File.ReadAllLines(FileName, System.Text.Encoding.Default)
+            Linedata = System.IO.File.ReadAllLines(FileName, System.Text.Encoding.GetEncoding(CodePage))
         Catch ex As Exception
             Return -2
         End Try
@@ -643,8 +670,7 @@ Partial Public Class EllaTia
         DataCount = 0
 
         Try
-            ' The log is written in the CodePage encoding, like the parameter file, while
-            ' xListRead reads with the system default encoding.
+            ' The log is written in the CodePage encoding, like the parameter file.
             Sw = New StreamWriter(FileName, False, System.Text.Encoding.GetEncoding(CodePage))
         Catch ex As Exception
             Return -1
@@ -764,6 +790,28 @@ Partial Public Class EllaTia
 
     End Function
 
+
+    Private Sub xFirstClockSet(ByVal Continuous As Boolean)
+
+        Dim intch As Integer
+        Dim FirstClock As TimeSpan
+
+        ' A test sends once, so its channels are due from zero. A run counts its intervals from
+        ' now, so that no burst of sends catches up with MClock. Channels not in use never fall due.
+        If Continuous Then
+            FirstClock = MClock.Elapsed
+        Else
+            FirstClock = TimeSpan.Zero
+        End If
+        For intch = 1 To MaxCh
+            If PingParam(intch).Channel = intch Then
+                PingClock(intch) = FirstClock
+            Else
+                PingClock(intch) = TimeSpan.MaxValue
+            End If
+        Next
+
+    End Sub
 
     Private Sub xStartInterval()
 
