@@ -594,7 +594,8 @@ Partial Public Class EllaTia
                         For tx = 0 To ItemArray.GetLength(0) - 1
 
                             ' Column 2 (IP) is left to Case Else and is never pasted; addresses
-                            ' come only from resolution.
+                            ' come only from resolution. After the destination, sharp1 moves each
+                            ' item and its cell past the IP column.
                             Select Case tx + CellXstart + sharp1
 
                                 'Checkbox列である場合
@@ -605,43 +606,43 @@ Partial Public Class EllaTia
 
                                         'チェックがあれば
                                         Case CheckState.Checked.ToString
-                                            PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx).Value = CheckState.Checked
+                                            PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = CheckState.Checked
 
                                         'チェックが無ければ
                                         Case CheckState.Unchecked.ToString
-                                            PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx).Value = CheckState.Unchecked
+                                            PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = CheckState.Unchecked
 
                                         '無効なら・・・あるのか？
                                         Case CheckState.Indeterminate.ToString
-                                            PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx).Value = CheckState.Indeterminate
+                                            PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = CheckState.Indeterminate
 
                                     End Select
 
                                 '宛先(Text)列である場合
                                 Case 1
-                                    PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx).Value = Trim(ItemArray(tx))
+                                    PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = Trim(ItemArray(tx))
                                     If tx < ItemArray.GetLength(0) - 1 Then sharp1 = 1
 
                                 Case 3
                                     ' No range check is done here; the assignment raises
                                     ' CellValueChanged, which clamps the value.
-                                    PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx).Value = Trim(Str(Val(ItemArray(tx))))
+                                    PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = Trim(Str(Val(ItemArray(tx))))
 
                                 Case 4
-                                    PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx).Value = Trim(Str(Val(ItemArray(tx))))
+                                    PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = Trim(Str(Val(ItemArray(tx))))
 
                                 Case 5
-                                    PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx).Value = Trim(Str(Val(ItemArray(tx))))
+                                    PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = Trim(Str(Val(ItemArray(tx))))
 
                                 Case 6
-                                    PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx).Value = Trim(Str(Val(ItemArray(tx))))
+                                    PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = Trim(Str(Val(ItemArray(tx))))
 
                                 Case 8
-                                    PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx).Value = Trim(Str(Val(ItemArray(tx))))
+                                    PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = Trim(Str(Val(ItemArray(tx))))
 
                                 Case 9
                                     ' Comment text is stored as pasted, without trimming.
-                                    PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx).Value = ItemArray(tx)
+                                    PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = ItemArray(tx)
                                 Case Else
                                     Continue For
 
