@@ -37,7 +37,7 @@ Public Class FileTests
         Dim list As String = TempFile("list.csv")
         Try
             WriteList(list, Header & "Default,,,1000,64,1000,128,n,-," & vbCrLf & "7,y,127.0.0.7,250,,,,y,-,開く" & vbCrLf)
-            ClickThroughDialog(form, "宛先開くToolStripMenuItem", "OpenFileDialog1", list)
+            ClickThroughDialog(form, "宛先開くToolStripMenuItem", list)
             Assert.Equal("EllaTia - [list.csv]", form.Text)
             Assert.Equal({"Checked", "127.0.0.7", "250", "Checked", "-", "開く"}, {Cell(form, 7, 0), Cell(form, 7, 1), Cell(form, 7, 3), Cell(form, 7, 7), Cell(form, 7, 8), Cell(form, 7, 9)})
             Assert.True(WaitFor(Function() Cell(form, 7, 2) = "127.0.0.7"))
@@ -47,7 +47,7 @@ Public Class FileTests
             For Each wrongHeader As String In {Header.Replace("Slow", "Late"), Header.Replace(",Comment", "")}
                 Dim wrong As String = TempFile("wrong.lst")
                 WriteList(wrong, wrongHeader & "7,y,127.0.0.7,,,,,,," & vbCrLf)
-                ClickThroughDialog(form, "宛先開くToolStripMenuItem", "OpenFileDialog1", wrong)
+                ClickThroughDialog(form, "宛先開くToolStripMenuItem", wrong)
                 Assert.Equal("EllaTia - [list.csv]", form.Text)
                 Assert.Equal("", Cell(form, 7, 1))
             Next
@@ -72,9 +72,9 @@ Public Class FileTests
             Assert.True(WaitFor(Function() Cell(form, 1, 2) = "127.0.0.1" AndAlso Cell(form, 2, 2) = "127.0.0.2"))
             Dim before As List(Of String) = Snapshot(form)
 
-            ClickThroughDialog(form, "宛先名前を付けて保存ToolStripMenuItem", "SaveFileDialog1", saved)
+            ClickThroughDialog(form, "宛先名前を付けて保存ToolStripMenuItem", saved)
             Assert.Equal("EllaTia - [saved.lst]", form.Text)
-            ClickThroughDialog(form, "宛先開くToolStripMenuItem", "OpenFileDialog1", saved)
+            ClickThroughDialog(form, "宛先開くToolStripMenuItem", saved)
             Assert.True(WaitFor(Function() Cell(form, 0, 2) <> "0.0.0.0" AndAlso Cell(form, 1, 2) = "127.0.0.1" AndAlso Cell(form, 2, 2) = "127.0.0.2"))
             Assert.Equal(before, Snapshot(form))
 
@@ -82,7 +82,7 @@ Public Class FileTests
             SetCell(form, 2, 9, "上書き")
             Click(form, "宛先上書き保存ToolStripMenuItem")
             SetCell(form, 2, 9, "")
-            ClickThroughDialog(form, "宛先開くToolStripMenuItem", "OpenFileDialog1", saved)
+            ClickThroughDialog(form, "宛先開くToolStripMenuItem", saved)
             Assert.Equal("上書き", Cell(form, 2, 9))
         Finally
             CloseForm(form)

@@ -83,15 +83,19 @@ Friend Module Harness
         GetType(Control).GetMethod("OnKeyDown", Flags).Invoke(Grid(form), New Object() {New KeyEventArgs(key)})
     End Sub
 
-    ''' <summary>Clicks a menu item whose file dialog is then answered with OK for the file.</summary>
-    Friend Sub ClickThroughDialog(ByVal form As EllaTia, ByVal menuItem As String, ByVal dialog As String, ByVal fileName As String)
-        Member(form, dialog).FileName = fileName
+    ''' <summary>
+    ''' Clicks a menu item, then types the file into its file dialog's name box and answers OK.
+    ''' </summary>
+    Friend Sub ClickThroughDialog(ByVal form As EllaTia, ByVal menuItem As String, ByVal fileName As String)
         Dim answer As New Timer With {.Interval = 50}
         AddHandler answer.Tick,
             Sub()
                 For Each shown As Form In Application.OpenForms
                     If shown IsNot form AndAlso shown.AcceptButton IsNot Nothing Then
                         answer.Stop()
+                        For Each box As Control In shown.Controls
+                            If TypeOf box Is ComboBox AndAlso CType(box, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then box.Text = fileName
+                        Next
                         shown.AcceptButton.PerformClick()
                         Exit For
                     End If
