@@ -28,7 +28,7 @@ Friend Module Harness
     ''' <summary>Stops the echoes, if any, and closes the form.</summary>
     Friend Sub CloseForm(ByVal form As EllaTia)
         If Member(form, "cmdStop").Enabled Then Click(form, "cmdStop")
-        WaitFor(Function() False, 200)
+        Pump(200)
         form.Close()
     End Sub
 
@@ -49,6 +49,11 @@ Friend Module Harness
         Loop While clock.ElapsedMilliseconds < milliseconds
         Return condition()
     End Function
+
+    ''' <summary>Lets the form run for a while.</summary>
+    Friend Sub Pump(ByVal milliseconds As Integer)
+        WaitFor(Function() False, milliseconds)
+    End Sub
 
     Friend Function Member(ByVal form As EllaTia, ByVal name As String) As Object
         Dim prop As PropertyInfo = GetType(EllaTia).GetProperty(name, Flags)

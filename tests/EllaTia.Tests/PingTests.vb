@@ -63,7 +63,7 @@ Public Class PingTests
             Click(form, "cmdReady")
             Click(form, "cmdTest")
             Assert.True(WaitFor(Function() LogRows(form).Count = 2 AndAlso Member(form, "cmdReady").Enabled))
-            WaitFor(Function() False, 300)
+            Pump(300)
             Dim rows As List(Of String()) = LogRows(form)
             Assert.Equal(2, rows.Count)
             rows.Sort(Function(a, b) String.CompareOrdinal(a(0), b(0)))
@@ -94,9 +94,9 @@ Public Class PingTests
             Click(form, "cmdReady")
             Click(form, "cmdStart")
             Assert.Equal({False, False, False, True, False, False}, Enabled(form, "cmdReady", "cmdTest", "cmdStart", "cmdStop", "chkRealTimeLog", "chkRealTimeGraph"))
-            WaitFor(Function() False, 1000)
+            Pump(1000)
             Click(form, "cmdStop")
-            WaitFor(Function() False, 300)
+            Pump(300)
             Assert.Equal({True, True, True, False, True, True}, Enabled(form, "cmdReady", "cmdTest", "cmdStart", "cmdStop", "chkRealTimeLog", "chkRealTimeGraph"))
 
             Dim rows As List(Of String()) = LogRows(form)
@@ -107,7 +107,7 @@ Public Class PingTests
             For number As Integer = 1 To first.Count
                 Assert.Equal(Format(number, "000000000"), first(number - 1)(1))
             Next
-            WaitFor(Function() False, 300)
+            Pump(300)
             Assert.Equal(rows.Count, LogRows(form).Count)
 
             ' With the log's check box off the log stays, while echoes go on; an edit during the
@@ -116,10 +116,10 @@ Public Class PingTests
             Dim sentBefore As Integer = sent(1, 0)
             Member(form, "chkRealTimeLog").Checked = False
             Click(form, "cmdStart")
-            WaitFor(Function() False, 500)
+            Pump(500)
             SetCell(form, 5, 9, "edited")
             Click(form, "cmdStop")
-            WaitFor(Function() False, 300)
+            Pump(300)
             Assert.Equal(rows.Count, LogRows(form).Count)
             Assert.True(sent(1, 0) > sentBefore + 3)
             Assert.Equal({True, False, False}, Enabled(form, "cmdReady", "cmdTest", "cmdStart"))
@@ -162,9 +162,9 @@ Public Class PingTests
         Try
             Click(form, "cmdReady")
             Click(form, "cmdStart")
-            WaitFor(Function() False, 500)
+            Pump(500)
             Click(form, "cmdStop")
-            WaitFor(Function() False, 300)
+            Pump(300)
             ClickThroughDialog(form, "Ping結果保存ToolStripMenuItem", results)
 
             Dim lines As String() = File.ReadAllLines(results, Text.Encoding.GetEncoding("Shift_JIS"))
