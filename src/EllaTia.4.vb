@@ -300,6 +300,10 @@ Partial Public Class EllaTia
 
                 Dim j As Integer = 1
                 Try
+                    ' This edit replaces any lookup still running for the row: the IP cell's Tag
+                    ' holds the one worker whose result PingParamList_AddressResolution takes.
+                    PingParamList.Rows(e.RowIndex).Cells(2).Tag = Nothing
+                    PingParamList.Rows(e.RowIndex).Cells(2).Style.BackColor = Color.Empty
                     ' An empty cell has a Nothing value, so ToString throws and the catch below
                     ' clears the IP cell.
                     valueEntered = PingParamList.Rows(e.RowIndex).Cells(j).Value.ToString & ""
@@ -323,9 +327,10 @@ Partial Public Class EllaTia
                         td.ColumnIndex = j
                         td.Address = valueEntered
 
-                        ' Each edit starts its own worker, and nothing cancels a worker that is
-                        ' still running.
+                        ' Each edit starts its own worker, and the result of one that a later edit
+                        ' replaced is dropped.
                         backgroundWorker = New System.ComponentModel.BackgroundWorker
+                        PingParamList.Rows(e.RowIndex).Cells(2).Tag = backgroundWorker
                         AddHandler backgroundWorker.DoWork, AddressOf PingParamList_DestinationChanged
                         AddHandler backgroundWorker.RunWorkerCompleted, AddressOf PingParamList_AddressResolution
 
@@ -500,6 +505,7 @@ Partial Public Class EllaTia
     Private Sub PingParamList_AddressResolution(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim tIpo As ListDNS
         tIpo = e.Result
+        If sender IsNot PingParamList.Rows(tIpo.RowIndex).Cells(2).Tag Then Exit Sub
         ' Invoke runs the cell update on the thread that owns the grid.
         Invoke(New AddressResolutionFinish(AddressOf xAddressResolutionFinish), New Object() {tIpo})
 
@@ -583,9 +589,13 @@ Partial Public Class EllaTia
 
 
                     '行ごとに分割
+                    ' Spreadsheet text ends with a line break, which starts no further line.
+                    If PasteString.EndsWith(vbLf) Then PasteString = PasteString.Remove(PasteString.Length - 1)
                     LineArray = PasteString.Split(vbLf)
 
                     For ty = 0 To LineArray.GetLength(0) - 1
+                        ' Lines past the last row are dropped.
+                        If CellYstart + ty >= PingParamList.RowCount Then Exit For
 
                         'タブで分割
                         ItemArray = LineArray(ty).Split(TsvChar)

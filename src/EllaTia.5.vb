@@ -409,6 +409,8 @@ Partial Public Class EllaTia
         End Try
 
         '１行目の見出しを解読
+        ' An empty file has no header line, and is refused like a wrong header.
+        If Linedata.Length = 0 Then Return 0
         DataFields = Split(Linedata(0), ",")
 
         'フィールド数を確認
@@ -752,7 +754,8 @@ Partial Public Class EllaTia
 
         Sw.Close()
 
-        Return DataCount
+        ' The For loop leaves DataCount one past the last record written.
+        Return DataCount - 1
 
     End Function
 

@@ -11,7 +11,7 @@ Partial Public Class EllaTia
     End Class
 
     ''' <summary>
-    ''' Per-channel send state. One instance is reused for every ping on its channel.
+    ''' Per-channel send state. Each ping's worker gets a copy of it.
     ''' </summary>
     Private Class EchoRequest
         Public Channel As Integer
@@ -301,15 +301,17 @@ Partial Public Class EllaTia
                     PingSequence(0, Sequence) = Channel
                     PingSequence(1, Sequence) = PingParam(Channel).Number
                     PingSequence(1, 0) = Sequence
-                    ' PingParam(Channel) is a class instance, so the worker gets this same object,
-                    ' with the Number and Sequence set here.
                     PingParam(Channel).Sequence = Sequence
                 End SyncLock
                 'model
                 PingWorker = New System.ComponentModel.BackgroundWorker()
                 AddHandler PingWorker.DoWork, AddressOf PingSend
                 AddHandler PingWorker.RunWorkerCompleted, AddressOf PingReceive
-                PingWorker.RunWorkerAsync(PingParam(Channel))
+                ' The worker gets its own copy of the request and payload buffer, because a send can
+                ' still be running, or not yet started, when the next one on this channel is due.
+                PingWorker.RunWorkerAsync(New EchoRequest With {.Channel = Channel, .Number = PingParam(Channel).Number, .Sequence = Sequence,
+                    .Param = New PingRequest With {.Address = PingParam(Channel).Param.Address, .Timeout = PingParam(Channel).Param.Timeout,
+                    .Buffer = CType(PingParam(Channel).Param.Buffer.Clone(), Byte()), .Options = PingParam(Channel).Param.Options}})
 
             End If
         Next
@@ -404,6 +406,7 @@ Partial Public Class EllaTia
             e.Result = Reply
 
         End Try
+        Pinger.Dispose()
 
     End Sub
 
@@ -538,12 +541,17 @@ Partial Public Class EllaTia
 
 
         'リストの監視処理:NG状態検知処理 リスト色変更
-        If PingLog(Channel, 0).OkNG < PingLog(Channel, Number).OkNG Then
-            PingLog(Channel, 0).OkNG = PingLog(Channel, Number).OkNG
-            ' RunWorkerAsync is called from the timer callback, not the UI thread, so this handler
-            ' does not rely on being on the UI thread. Every UI update goes through Invoke.
-            Me.Invoke(New PingParamListUpdate(AddressOf xPingListColor), Channel)
-        End If
+        ' Replies of one channel can finish together, so the worst result is compared and set
+        ' under the lock.
+        SyncLock (SyncLockObj2)
+            If PingLog(Channel, 0).OkNG < PingLog(Channel, Number).OkNG Then
+                PingLog(Channel, 0).OkNG = PingLog(Channel, Number).OkNG
+                ' RunWorkerAsync is called from the timer callback, not the UI thread, so this
+                ' handler does not rely on being on the UI thread. Every UI update goes through
+                ' Invoke.
+                Me.Invoke(New PingParamListUpdate(AddressOf xPingListColor), Channel)
+            End If
+        End SyncLock
 
         '■単体グラフ■
         If chkRealTimeGraph.Checked = True Then

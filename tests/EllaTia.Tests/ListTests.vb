@@ -121,6 +121,15 @@ Public Class ListTests
             Grid(form).CurrentCell = Grid(form).Rows(5).Cells(3)
             Click(form, "貼り付けToolStripMenuItem")
             Assert.Equal({"300", "1000"}, {Cell(form, 5, 3), Cell(form, 5, 4)})
+
+            ' The line break that ends spreadsheet text blanks no row, and lines past row 30 are dropped.
+            SetCell(form, 30, 1, "127.0.0.30")
+            Clipboard.SetText("127.0.0.28" & vbCrLf & "127.0.0.29" & vbCrLf)
+            PressKey(form, 28, 1, Keys.Control Or Keys.V)
+            Assert.Equal({"127.0.0.28", "127.0.0.29", "127.0.0.30"}, {Cell(form, 28, 1), Cell(form, 29, 1), Cell(form, 30, 1)})
+            Clipboard.SetText("127.0.0.40" & vbCrLf & "127.0.0.41")
+            PressKey(form, 30, 1, Keys.Control Or Keys.V)
+            Assert.Equal("127.0.0.40", Cell(form, 30, 1))
         Finally
             CloseForm(form)
         End Try
