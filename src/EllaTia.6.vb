@@ -309,7 +309,7 @@ Partial Public Class EllaTia
                 AddHandler PingWorker.RunWorkerCompleted, AddressOf PingReceive
                 ' The worker gets its own copy of the request and payload buffer, because a send can
                 ' still be running, or not yet started, when the next one on this channel is due.
-                PingWorker.RunWorkerAsync(New EchoRequest With {.Channel = Channel, .Number = PingParam(Channel).Number, .Sequence = Sequence,
+                PingWorker.RunWorkerAsync(New EchoRequest With {.Channel = Channel, .Number = PingParam(Channel).Number, .Sequence = PingParam(Channel).Sequence,
                     .Param = New PingRequest With {.Address = PingParam(Channel).Param.Address, .Timeout = PingParam(Channel).Param.Timeout,
                     .Buffer = CType(PingParam(Channel).Param.Buffer.Clone(), Byte()), .Options = PingParam(Channel).Param.Options}})
 
