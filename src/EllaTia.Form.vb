@@ -20,8 +20,9 @@ Partial Public Class EllaTia
     ''' </summary>
     Private Sub EllaTia_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        'EllaTiaGlobal.vb : 定数、変数
-        'EllaTiaFunction.vb : リストデータ、ファイルアクセス、PING発行、PINGログ、グラフ 処理
+        'EllaTia.vb : 定数、変数
+        'EllaTia.Function.vb : リストデータ、ファイルアクセス、PINGログ、グラフ 処理
+        'EllaTia.Ping.vb : PING発行
 
         'リストデータ初期設定
         xListInit()
