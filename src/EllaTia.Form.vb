@@ -242,15 +242,15 @@ Partial Public Class EllaTia
             ' A row whose Channel matches its index is in use and keeps the default colour; any
             ' other row is greyed with WhiteSmoke.
             If PingParam(intch).Channel = intch Then
-                PingParamList.Rows(intch).Cells(0).Style.BackColor = Color.Empty
-                PingParamList.Rows(intch).Cells(0).Style.SelectionBackColor = Color.Empty
-                PingParamList.Rows(intch).Cells(1).Style.BackColor = Color.Empty
-                PingParamList.Rows(intch).Cells(1).Style.SelectionBackColor = Color.Empty
+                PingParamList.Rows(intch).Cells(ListCol.Ping).Style.BackColor = Color.Empty
+                PingParamList.Rows(intch).Cells(ListCol.Ping).Style.SelectionBackColor = Color.Empty
+                PingParamList.Rows(intch).Cells(ListCol.Destination).Style.BackColor = Color.Empty
+                PingParamList.Rows(intch).Cells(ListCol.Destination).Style.SelectionBackColor = Color.Empty
             Else
-                PingParamList.Rows(intch).Cells(0).Style.BackColor = Color.WhiteSmoke
-                PingParamList.Rows(intch).Cells(0).Style.SelectionBackColor = Color.Empty
-                PingParamList.Rows(intch).Cells(1).Style.BackColor = Color.WhiteSmoke
-                PingParamList.Rows(intch).Cells(1).Style.SelectionBackColor = Color.Empty
+                PingParamList.Rows(intch).Cells(ListCol.Ping).Style.BackColor = Color.WhiteSmoke
+                PingParamList.Rows(intch).Cells(ListCol.Ping).Style.SelectionBackColor = Color.Empty
+                PingParamList.Rows(intch).Cells(ListCol.Destination).Style.BackColor = Color.WhiteSmoke
+                PingParamList.Rows(intch).Cells(ListCol.Destination).Style.SelectionBackColor = Color.Empty
             End If
 
         Next
@@ -282,7 +282,7 @@ Partial Public Class EllaTia
         ' fragment, 8 stop count, 9 comment. Column -1 comes only from the Enter key handler: it
         ' re-resolves the address without marking the list as changed.
         Select Case e.ColumnIndex
-            Case 0
+            Case ListCol.Ping
                 ClistChange = True
                 ' Row 0 may keep Indeterminate. For channel rows it is turned into Unchecked, and
                 ' EndEdit/BeginEdit let the value be written during an edit.
@@ -294,17 +294,17 @@ Partial Public Class EllaTia
                     End If
                 End If
 
-            Case -1, 1
+            Case ListCol.DstChange, ListCol.Destination
 
                 '1桁目の宛先変更を反映
-                If e.ColumnIndex = 1 Then ClistChange = True
+                If e.ColumnIndex = ListCol.Destination Then ClistChange = True
 
-                Dim j As Integer = 1
+                Dim j As Integer = ListCol.Destination
                 Try
                     ' This edit replaces any lookup still running for the row: the IP cell's Tag
                     ' holds the one worker whose result PingParamList_AddressResolution takes.
-                    PingParamList.Rows(e.RowIndex).Cells(2).Tag = Nothing
-                    PingParamList.Rows(e.RowIndex).Cells(2).Style.BackColor = Color.Empty
+                    PingParamList.Rows(e.RowIndex).Cells(ListCol.IPAddress).Tag = Nothing
+                    PingParamList.Rows(e.RowIndex).Cells(ListCol.IPAddress).Style.BackColor = Color.Empty
                     ' An empty cell has a Nothing value, so ToString throws and the catch below
                     ' clears the IP cell.
                     valueEntered = PingParamList.Rows(e.RowIndex).Cells(j).Value.ToString & ""
@@ -322,7 +322,7 @@ Partial Public Class EllaTia
                     If valueEntered <> "" Then
                         ' HotTrack marks the IP cell as pending until xAddressResolutionFinish
                         ' resets its colour.
-                        PingParamList.Rows(e.RowIndex).Cells(2).Style.BackColor = SystemColors.HotTrack
+                        PingParamList.Rows(e.RowIndex).Cells(ListCol.IPAddress).Style.BackColor = SystemColors.HotTrack
 
                         td.RowIndex = e.RowIndex
                         td.ColumnIndex = j
@@ -331,25 +331,25 @@ Partial Public Class EllaTia
                         ' Each edit starts its own worker, and the result of one that a later edit
                         ' replaced is dropped.
                         backgroundWorker = New System.ComponentModel.BackgroundWorker
-                        PingParamList.Rows(e.RowIndex).Cells(2).Tag = backgroundWorker
+                        PingParamList.Rows(e.RowIndex).Cells(ListCol.IPAddress).Tag = backgroundWorker
                         AddHandler backgroundWorker.DoWork, AddressOf PingParamList_DestinationChanged
                         AddHandler backgroundWorker.RunWorkerCompleted, AddressOf PingParamList_AddressResolution
 
                         backgroundWorker.RunWorkerAsync(td)
                     Else
-                        PingParamList.Rows(e.RowIndex).Cells(2).Value = ""
+                        PingParamList.Rows(e.RowIndex).Cells(ListCol.IPAddress).Value = ""
 
                     End If
                 Catch ex As Exception
-                    PingParamList.Rows(e.RowIndex).Cells(2).Value = ""
+                    PingParamList.Rows(e.RowIndex).Cells(ListCol.IPAddress).Value = ""
                 End Try
 
-            Case 2 'IP
+            Case ListCol.IPAddress 'IP
 
                 ClistChange = True
 
 
-            Case 3 'Send毎
+            Case ListCol.Interval 'Send毎
 
                 ClistChange = True
 
@@ -373,7 +373,7 @@ Partial Public Class EllaTia
                 End If
                 PingParamList.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = valueAddress
 
-            Case 4 'Size
+            Case ListCol.Size 'Size
 
                 ClistChange = True
 
@@ -394,7 +394,7 @@ Partial Public Class EllaTia
                 PingParamList.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = valueAddress
 
 
-            Case 5 'Time out mS
+            Case ListCol.TimeOut 'Time out mS
 
                 ClistChange = True
 
@@ -414,7 +414,7 @@ Partial Public Class EllaTia
                 End If
                 PingParamList.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = valueAddress
 
-            Case 6 'TTL
+            Case ListCol.TTL 'TTL
 
                 ClistChange = True
 
@@ -434,7 +434,7 @@ Partial Public Class EllaTia
                 End If
                 PingParamList.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = valueAddress
 
-            Case 7 'Don't Fragment
+            Case ListCol.DF 'Don't Fragment
 
                 ClistChange = True
 
@@ -446,7 +446,7 @@ Partial Public Class EllaTia
                     End If
                 End If
 
-            Case 8 'Stop State
+            Case ListCol.Slow 'Stop State
 
                 ClistChange = True
 
@@ -468,7 +468,7 @@ Partial Public Class EllaTia
                     End If
                 End If
                 PingParamList.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = valueAddress
-            Case 9 'Comment
+            Case ListCol.Comment 'Comment
 
                 ClistChange = True
 
@@ -506,7 +506,7 @@ Partial Public Class EllaTia
     Private Sub PingParamList_AddressResolution(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim tIpo As ListDNS
         tIpo = e.Result
-        If sender IsNot PingParamList.Rows(tIpo.RowIndex).Cells(2).Tag Then Exit Sub
+        If sender IsNot PingParamList.Rows(tIpo.RowIndex).Cells(ListCol.IPAddress).Tag Then Exit Sub
         ' Invoke runs the cell update on the thread that owns the grid.
         Invoke(New AddressResolutionFinish(AddressOf xAddressResolutionFinish), New Object() {tIpo})
 
@@ -515,10 +515,10 @@ Partial Public Class EllaTia
     Private Sub xAddressResolutionFinish(ByVal e As ListDNS)
         ' Writing only on a real change avoids raising CellValueChanged for column 2, which would
         ' mark the list as changed.
-        If PingParamList.Rows(e.RowIndex).Cells(2).Value.ToString <> e.Address Then
-            PingParamList.Rows(e.RowIndex).Cells(2).Value = e.Address
+        If PingParamList.Rows(e.RowIndex).Cells(ListCol.IPAddress).Value.ToString <> e.Address Then
+            PingParamList.Rows(e.RowIndex).Cells(ListCol.IPAddress).Value = e.Address
         End If
-        PingParamList.Rows(e.RowIndex).Cells(2).Style.BackColor = Color.Empty
+        PingParamList.Rows(e.RowIndex).Cells(ListCol.IPAddress).Style.BackColor = Color.Empty
     End Sub
 
     'チェックボックスとコンボボックスの変更を即時反映
@@ -526,7 +526,7 @@ Partial Public Class EllaTia
         ' Committing at once makes CellValueChanged fire on each click in the check box columns,
         ' not only when the cell is left.
         Select Case PingParamList.CurrentCellAddress.X
-            Case 0, 7
+            Case ListCol.Ping, ListCol.DF
                 PingParamList.CommitEdit(DataGridViewDataErrorContexts.Commit)
         End Select
     End Sub
@@ -552,10 +552,10 @@ Partial Public Class EllaTia
         Skipk = False
         Select Case e.KeyCode
             Case Keys.Enter
-                If CellXstart = 1 Then
+                If CellXstart = ListCol.Destination Then
                     ' Enter in the destination column runs name resolution again through column
                     ' -1.
-                    ie = New DataGridViewCellEventArgs(-1, CellYstart)
+                    ie = New DataGridViewCellEventArgs(ListCol.DstChange, CellYstart)
                     PingParamList_CellValueChanged(sender, ie)
                 End If
 
@@ -610,7 +610,7 @@ Partial Public Class EllaTia
                             Select Case tx + CellXstart + sharp1
 
                                 'Checkbox列である場合
-                                Case 0, 7
+                                Case ListCol.Ping, ListCol.DF
                                     ' Only the exact names Checked, Unchecked and Indeterminate
                                     ' change a check box cell; any other text leaves it as it was.
                                     Select Case ItemArray(tx)
@@ -630,28 +630,28 @@ Partial Public Class EllaTia
                                     End Select
 
                                 '宛先(Text)列である場合
-                                Case 1
+                                Case ListCol.Destination
                                     PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = Trim(ItemArray(tx))
                                     If tx < ItemArray.GetLength(0) - 1 Then sharp1 = 1
 
-                                Case 3
+                                Case ListCol.Interval
                                     ' No range check is done here; the assignment raises
                                     ' CellValueChanged, which clamps the value.
                                     PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = Trim(Str(Val(ItemArray(tx))))
 
-                                Case 4
+                                Case ListCol.Size
                                     PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = Trim(Str(Val(ItemArray(tx))))
 
-                                Case 5
+                                Case ListCol.TimeOut
                                     PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = Trim(Str(Val(ItemArray(tx))))
 
-                                Case 6
+                                Case ListCol.TTL
                                     PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = Trim(Str(Val(ItemArray(tx))))
 
-                                Case 8
+                                Case ListCol.Slow
                                     PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = Trim(Str(Val(ItemArray(tx))))
 
-                                Case 9
+                                Case ListCol.Comment
                                     ' Comment text is stored as pasted, without trimming.
                                     PingParamList.Rows(CellYstart + ty).Cells(CellXstart + tx + sharp1).Value = ItemArray(tx)
                                 Case Else

@@ -66,17 +66,17 @@ Partial Public Class EllaTia
             PingParam(I).Number = 0
             PingLogCount(I) = 0
 
-            J = PingParamList.Rows(I).Cells(0).Value.ToString
+            J = PingParamList.Rows(I).Cells(ListCol.Ping).Value.ToString
             If J = CheckState.Checked.ToString Then
                 PingParam(I).Channel = I
             Else
                 PingParam(I).Channel = 0
             End If
 
-            J = PingParamList.Rows(I).Cells(1).Value.ToString & ""
+            J = PingParamList.Rows(I).Cells(ListCol.Destination).Value.ToString & ""
             PingDstName(I) = J
 
-            J = PingParamList.Rows(I).Cells(2).Value.ToString
+            J = PingParamList.Rows(I).Cells(ListCol.IPAddress).Value.ToString
             If J <> "" Then
                 PingParam(I).Param.Address = Net.IPAddress.Parse(J)
             Else
@@ -86,7 +86,7 @@ Partial Public Class EllaTia
                 PingParam(I).Channel = 0
             End If
 
-            J = PingParamList.Rows(I).Cells(3).Value.ToString
+            J = PingParamList.Rows(I).Cells(ListCol.Interval).Value.ToString
             If J <> "" Then
                 PingInterval(I) = Val(J)
             Else
@@ -96,16 +96,16 @@ Partial Public Class EllaTia
                 PingInterval(I) = PingInterval(0)
             End If
 
-            J = PingParamList.Rows(I).Cells(4).Value.ToString
+            J = PingParamList.Rows(I).Cells(ListCol.Size).Value.ToString
             If J <> "" Then
                 ' The payload length is the size cell minus 18. A size of 18 gives an empty
                 ' buffer, and below 18 the upper bound drops under -1, which ReDim rejects.
                 SendBuffers = Val(J) - 18
             Else
-                SendBuffers = Val(PingParamList.Rows(0).Cells(4).Value.ToString) - 18
+                SendBuffers = Val(PingParamList.Rows(0).Cells(ListCol.Size).Value.ToString) - 18
             End If
 
-            J = PingParamList.Rows(I).Cells(9).Value.ToString
+            J = PingParamList.Rows(I).Cells(ListCol.Comment).Value.ToString
             If J = "" Then
                 ' The fixed head is "EllaTia" plus 39 spaces, 46 characters. The row comment and
                 ' eight spaces follow only when a comment exists.
@@ -122,21 +122,21 @@ Partial Public Class EllaTia
 
             PingParam(I).Param.Buffer = BufferList
 
-            J = PingParamList.Rows(I).Cells(5).Value.ToString
+            J = PingParamList.Rows(I).Cells(ListCol.TimeOut).Value.ToString
             If J <> "" Then
                 PingParam(I).Param.Timeout = Val(J)
             Else
                 PingParam(I).Param.Timeout = PingParam(0).Param.Timeout
             End If
 
-            J = PingParamList.Rows(I).Cells(6).Value.ToString
+            J = PingParamList.Rows(I).Cells(ListCol.TTL).Value.ToString
             If J <> "" Then
                 PingParam(I).Param.Options.Ttl = Val(J)
             Else
                 PingParam(I).Param.Options.Ttl = PingParam(0).Param.Options.Ttl
             End If
 
-            J = PingParamList.Rows(I).Cells(7).Value.ToString
+            J = PingParamList.Rows(I).Cells(ListCol.DF).Value.ToString
             If J = CheckState.Checked.ToString Then
                 PingParam(I).Param.Options.DontFragment = True
             ElseIf J = CheckState.Unchecked.ToString Then
@@ -146,14 +146,14 @@ Partial Public Class EllaTia
                 PingParam(I).Param.Options.DontFragment = PingParam(0).Param.Options.DontFragment
             End If
 
-            J = PingParamList.Rows(I).Cells(8).Value.ToString
+            J = PingParamList.Rows(I).Cells(ListCol.Slow).Value.ToString
             If J <> "" Then
                 PingSlow(I) = Val(J)
             Else
                 PingSlow(I) = PingSlow(0)
             End If
 
-            J = PingParamList.Rows(I).Cells(9).Value.ToString & ""
+            J = PingParamList.Rows(I).Cells(ListCol.Comment).Value.ToString & ""
             PingComment(I) = J
         Next I
 
@@ -176,21 +176,21 @@ Partial Public Class EllaTia
         FormReady = False
 
         HostName = Dns.GetHostName
-        PingParamList.Rows(0).Cells(1).Value = HostName
+        PingParamList.Rows(0).Cells(ListCol.Destination).Value = HostName
 
         ' This is read before row 0 is overwritten, so the check below compares the old address
         ' with the new one.
-        IpAdress0 = PingParamList.Rows(0).Cells(2).Value.ToString & ""
+        IpAdress0 = PingParamList.Rows(0).Cells(ListCol.IPAddress).Value.ToString & ""
 
         IpAddress = Dns.GetHostAddresses("")(0).ToString & ""
-        PingParamList.Rows(0).Cells(2).Value = IpAddress
+        PingParamList.Rows(0).Cells(ListCol.IPAddress).Value = IpAddress
         FormReady = True
 
         If (IpAdress0 = "127.0.0.1" Or IpAdress0 = "0.0.0.0") And IpAdress0 <> IpAddress Then
             For I = 1 To MaxCh
-                If PingParamList.Rows(I).Cells(1).Value.ToString <> "" Then
-                    If PingParamList.Rows(I).Cells(2).Value.ToString = "" Then
-                        CellValueChangedEventArgs = New DataGridViewCellEventArgs(-1, I)
+                If PingParamList.Rows(I).Cells(ListCol.Destination).Value.ToString <> "" Then
+                    If PingParamList.Rows(I).Cells(ListCol.IPAddress).Value.ToString = "" Then
+                        CellValueChangedEventArgs = New DataGridViewCellEventArgs(ListCol.DstChange, I)
                         PingParamList_CellValueChanged(sender, CellValueChangedEventArgs)
                     End If
                 End If
@@ -223,10 +223,10 @@ Partial Public Class EllaTia
                 SelectionBackColor = Color.Purple
         End Select
 
-        PingParamList.Rows(Channel).Cells(0).Style.BackColor = BackColor
-        PingParamList.Rows(Channel).Cells(0).Style.SelectionBackColor = SelectionBackColor
-        PingParamList.Rows(Channel).Cells(1).Style.BackColor = BackColor
-        PingParamList.Rows(Channel).Cells(1).Style.SelectionBackColor = SelectionBackColor
+        PingParamList.Rows(Channel).Cells(ListCol.Ping).Style.BackColor = BackColor
+        PingParamList.Rows(Channel).Cells(ListCol.Ping).Style.SelectionBackColor = SelectionBackColor
+        PingParamList.Rows(Channel).Cells(ListCol.Destination).Style.BackColor = BackColor
+        PingParamList.Rows(Channel).Cells(ListCol.Destination).Style.SelectionBackColor = SelectionBackColor
 
     End Sub
 
@@ -270,8 +270,8 @@ Partial Public Class EllaTia
         Ch = PingSequence(0, DataCount)
         N = PingSequence(1, DataCount)
 
-        PingResultLog.Rows.Item(DataCount - 1).Cells(0).Value = Format(Ch, "00")
-        PingResultLog.Rows.Item(DataCount - 1).Cells(1).Value = Format(PingLog(Ch, N).Number, "000000000")
+        PingResultLog.Rows.Item(DataCount - 1).Cells(LogCol.Ch).Value = Format(Ch, "00")
+        PingResultLog.Rows.Item(DataCount - 1).Cells(LogCol.Number).Value = Format(PingLog(Ch, N).Number, "000000000")
 
         Select Case PingLog(Ch, N).OkNG
             Case 1
@@ -295,23 +295,23 @@ Partial Public Class EllaTia
                 BackColor = Color.Magenta
                 SelectionBackColor = Color.Purple
         End Select
-        PingResultLog.Rows.Item(DataCount - 1).Cells(2).Value = J
-        PingResultLog.Rows.Item(DataCount - 1).Cells(2).Style.BackColor = BackColor
-        PingResultLog.Rows.Item(DataCount - 1).Cells(2).Style.SelectionBackColor = SelectionBackColor
+        PingResultLog.Rows.Item(DataCount - 1).Cells(LogCol.Result).Value = J
+        PingResultLog.Rows.Item(DataCount - 1).Cells(LogCol.Result).Style.BackColor = BackColor
+        PingResultLog.Rows.Item(DataCount - 1).Cells(LogCol.Result).Style.SelectionBackColor = SelectionBackColor
 
-        PingResultLog.Rows.Item(DataCount - 1).Cells(3).Value = xTimeStamp(PingLog(Ch, N).PingClock)
+        PingResultLog.Rows.Item(DataCount - 1).Cells(LogCol.PingSendClock).Value = xTimeStamp(PingLog(Ch, N).PingClock)
 
-        PingResultLog.Rows.Item(DataCount - 1).Cells(4).Value = PingLog(Ch, N).DestinationName
-        PingResultLog.Rows.Item(DataCount - 1).Cells(5).Value = PingLog(Ch, N).DestinationIP.ToString
+        PingResultLog.Rows.Item(DataCount - 1).Cells(LogCol.DestinationName).Value = PingLog(Ch, N).DestinationName
+        PingResultLog.Rows.Item(DataCount - 1).Cells(LogCol.DestinationIP).Value = PingLog(Ch, N).DestinationIP.ToString
         I = PingLog(Ch, N).Status
-        PingResultLog.Rows.Item(DataCount - 1).Cells(6).Value = I.ToString
+        PingResultLog.Rows.Item(DataCount - 1).Cells(LogCol.Status).Value = I.ToString
         ' If the reply address cannot be turned into text, "-" is shown.
         Try
             J = PingLog(Ch, N).ReplyIP.ToString
         Catch ex As Exception
             J = "-"
         End Try
-        PingResultLog.Rows.Item(DataCount - 1).Cells(7).Value = J
+        PingResultLog.Rows.Item(DataCount - 1).Cells(LogCol.ReplyIP).Value = J
         L = PingLog(Ch, N).RoundtripTime
         ' Negative round trip, size and TTL values mean no value and are shown as "-".
         If L >= 0 Then
@@ -319,21 +319,21 @@ Partial Public Class EllaTia
         Else
             J = "-"
         End If
-        PingResultLog.Rows.Item(DataCount - 1).Cells(8).Value = J
+        PingResultLog.Rows.Item(DataCount - 1).Cells(LogCol.RoundTrip).Value = J
         K = PingLog(Ch, N).Size
         If K >= 0 Then
             J = Trim(K.ToString)
         Else
             J = "-"
         End If
-        PingResultLog.Rows.Item(DataCount - 1).Cells(9).Value = J
+        PingResultLog.Rows.Item(DataCount - 1).Cells(LogCol.ReplySize).Value = J
         K = PingLog(Ch, N).TTL
         If K >= 0 Then
             J = Trim(K.ToString)
         Else
             J = "-"
         End If
-        PingResultLog.Rows.Item(DataCount - 1).Cells(10).Value = J
+        PingResultLog.Rows.Item(DataCount - 1).Cells(LogCol.ReplyTTL).Value = J
         M = PingLog(Ch, N).PingDelay
         If M >= 0 Then
             ' PingDelay carries three implied decimals: 1234 shows as "1.234" and 5 as "0.005".
@@ -342,8 +342,8 @@ Partial Public Class EllaTia
         Else
             J = "-"
         End If
-        PingResultLog.Rows.Item(DataCount - 1).Cells(11).Value = J
-        PingResultLog.Rows.Item(DataCount - 1).Cells(12).Value = PingLog(Ch, N).Comment
+        PingResultLog.Rows.Item(DataCount - 1).Cells(LogCol.ReplyDelay).Value = J
+        PingResultLog.Rows.Item(DataCount - 1).Cells(LogCol.Comment).Value = PingLog(Ch, N).Comment
 
     End Sub
 
@@ -414,17 +414,17 @@ Partial Public Class EllaTia
         DataFields = Split(Linedata(0), ",")
 
         'フィールド数を確認
-        If UBound(DataFields) <> 9 Then
+        If UBound(DataFields) <> FileCol.Comment Then
             ' 0 is returned both for an unknown header and for a file with no channel lines. -1
             ' means a missing file and -2 an unreadable one.
             Return 0
         End If
 
         'フィールドの順序と名称を確認
-        If DataFields(0) <> "EllaTia" Then
+        If DataFields(FileCol.Ch) <> "EllaTia" Then
             Return 0
         End If
-        For I = 1 To 9
+        For I = FileCol.Ping To FileCol.Comment
             If DataFields(I) <> PingParamList.Columns(ColumnOffset(I)).HeaderText Then
                 Return 0
             End If
@@ -434,9 +434,9 @@ Partial Public Class EllaTia
             ' The limit of 10 keeps commas inside the last field, the comment, as part of that
             ' field. This matches xListWrite writing the comment last.
             DataFields = Split(Linedata(I), ",", 10)
-            Number = Val(DataFields(0))
+            Number = Val(DataFields(FileCol.Ch))
 
-            If DataFields(0) = "Default" Then
+            If DataFields(FileCol.Ch) = "Default" Then
                 ' The grid is reset only when Default is the first data line and more lines
                 ' follow. Otherwise channels not in the file keep their current values.
                 If I = 1 And UBound(Linedata) > 1 Then
@@ -444,13 +444,13 @@ Partial Public Class EllaTia
                 End If
 
                 'B列は空白
-                For K = 3 To 6
+                For K = FileCol.Interval To FileCol.TTL
                     L = Val(DataFields(K))
                     ' Val turns non-numeric text into 0, and Trim removes the leading space Str
                     ' adds to positive numbers.
                     PingParamList.Rows(0).Cells(ColumnOffset(K)).Value = Trim(Str(L))
                 Next K
-                K = 7
+                K = FileCol.DF
                 J = LCase(DataFields(K))
                 If J = "y" Then
                     Checked = CheckState.Checked
@@ -458,10 +458,10 @@ Partial Public Class EllaTia
                     Checked = CheckState.Unchecked
                 End If
                 PingParamList.Rows(0).Cells(ColumnOffset(K)).Value = Checked
-                K = 8
+                K = FileCol.Slow
                 L = Val(DataFields(K))
                 PingParamList.Rows(0).Cells(ColumnOffset(K)).Value = Trim(Str(L))
-                K = 9
+                K = FileCol.Comment
                 J = DataFields(K)
                 PingParamList.Rows(0).Cells(ColumnOffset(K)).Value = J
 
@@ -469,7 +469,7 @@ Partial Public Class EllaTia
                 'パラメータの登録があった
                 DataCount = DataCount + 1
                 'B列
-                K = 1
+                K = FileCol.Ping
                 J = LCase(DataFields(K))
                 If J = "y" Then
                     Checked = CheckState.Checked
@@ -478,10 +478,10 @@ Partial Public Class EllaTia
                 End If
                 PingParamList.Rows(Number).Cells(ColumnOffset(K)).Value = Checked
                 'C列
-                K = 2
+                K = FileCol.Destination
                 J = DataFields(K)
                 PingParamList.Rows(Number).Cells(ColumnOffset(K)).Value = J
-                For K = 3 To 6
+                For K = FileCol.Interval To FileCol.TTL
                     L = Val(DataFields(K))
                     If L > 0 Then
                         'Defaultと違う場合は上書きする
@@ -492,7 +492,7 @@ Partial Public Class EllaTia
                         PingParamList.Rows(Number).Cells(ColumnOffset(K)).Value = ""
                     End If
                 Next K
-                K = 7
+                K = FileCol.DF
                 J = LCase(DataFields(K))
                 If J = "y" Then
                     Checked = CheckState.Checked
@@ -504,7 +504,7 @@ Partial Public Class EllaTia
                     Checked = CheckState.Indeterminate
                 End If
                 PingParamList.Rows(Number).Cells(ColumnOffset(K)).Value = Checked
-                K = 8
+                K = FileCol.Slow
                 J = DataFields(K)
                 If J <> "-" Then
                     L = Val(DataFields(K))
@@ -519,7 +519,7 @@ Partial Public Class EllaTia
                     ' row 0's slow value.
                     PingParamList.Rows(Number).Cells(ColumnOffset(K)).Value = J
                 End If
-                K = 9
+                K = FileCol.Comment
                 J = DataFields(K)
                 PingParamList.Rows(Number).Cells(ColumnOffset(K)).Value = J
             End If
@@ -558,7 +558,7 @@ Partial Public Class EllaTia
         '1行目の見出しを作成
         Try
             Sw.Write("EllaTia")
-            For I = 1 To 9
+            For I = FileCol.Ping To FileCol.Comment
                 Sw.Write("," & PingParamList.Columns(ColumnOffset(I)).HeaderText)
             Next
             Sw.WriteLine("")
@@ -571,19 +571,19 @@ Partial Public Class EllaTia
             ' The two empty fields fill positions 1 and 2, so fields 3 to 9 line up with the
             ' channel lines.
             Sw.Write("Default,,")
-            For I = 3 To 6
+            For I = FileCol.Interval To FileCol.TTL
                 Sw.Write("," & Trim(PingParamList.Rows(0).Cells(ColumnOffset(I)).Value.ToString))
             Next
-            I = 7
+            I = FileCol.DF
             If PingParamList.Rows(0).Cells(ColumnOffset(I)).Value.ToString = CheckState.Checked.ToString Then
                 J = "y"
             Else
                 J = "n"
             End If
             Sw.Write("," & J)
-            I = 8
+            I = FileCol.Slow
             Sw.Write("," & Trim(PingParamList.Rows(0).Cells(ColumnOffset(I)).Value.ToString))
-            I = 9
+            I = FileCol.Comment
             Sw.WriteLine("," & PingParamList.Rows(0).Cells(ColumnOffset(I)).Value.ToString)
         Catch ex As Exception
             Sw.Close()
@@ -595,23 +595,23 @@ Partial Public Class EllaTia
             ' Unchecked, a non-empty text field, or don't-fragment not Indeterminate.
             For N = 1 To MaxCh
                 K = 0
-                I = 1
+                I = FileCol.Ping
                 If PingParamList.Rows(N).Cells(ColumnOffset(I)).Value.ToString <> CheckState.Unchecked.ToString Then
                     K = N
                 End If
 
-                For I = 2 To 6
+                For I = FileCol.Destination To FileCol.TTL
                     If PingParamList.Rows(N).Cells(ColumnOffset(I)).Value.ToString & "" <> "" Then
                         K = N
                     End If
                 Next
 
-                I = 7
+                I = FileCol.DF
                 If PingParamList.Rows(N).Cells(ColumnOffset(I)).Value.ToString <> CheckState.Indeterminate.ToString Then
                     K = N
                 End If
 
-                For I = 8 To 9
+                For I = FileCol.Slow To FileCol.Comment
                     If PingParamList.Rows(N).Cells(ColumnOffset(I)).Value.ToString & "" <> "" Then
                         K = N
                     End If
@@ -620,17 +620,17 @@ Partial Public Class EllaTia
                 If K >= 1 Then
                     DataCount = DataCount + 1
                     Sw.Write(Trim(N.ToString))
-                    I = 1
+                    I = FileCol.Ping
                     If PingParamList.Rows(N).Cells(ColumnOffset(I)).Value.ToString = CheckState.Checked.ToString Then
                         J = "y"
                     Else
                         J = "n"
                     End If
                     Sw.Write("," & J)
-                    For I = 2 To 6
+                    For I = FileCol.Destination To FileCol.TTL
                         Sw.Write("," & Trim(PingParamList.Rows(N).Cells(ColumnOffset(I)).Value.ToString))
                     Next
-                    I = 7
+                    I = FileCol.DF
                     If PingParamList.Rows(N).Cells(ColumnOffset(I)).Value.ToString = CheckState.Checked.ToString Then
                         J = "y"
                     ElseIf PingParamList.Rows(N).Cells(ColumnOffset(I)).Value.ToString = CheckState.Unchecked.ToString Then
@@ -641,9 +641,9 @@ Partial Public Class EllaTia
                         J = ""
                     End If
                     Sw.Write("," & J)
-                    I = 8
+                    I = FileCol.Slow
                     Sw.Write("," & Trim(PingParamList.Rows(N).Cells(ColumnOffset(I)).Value.ToString))
-                    I = 9
+                    I = FileCol.Comment
                     Sw.WriteLine("," & Trim(PingParamList.Rows(N).Cells(ColumnOffset(I)).Value.ToString))
                 End If
             Next
@@ -827,9 +827,8 @@ Partial Public Class EllaTia
         ' The delegate is kept in a field so it is not collected while the multimedia timer still
         ' calls it. The callback runs on a timer thread, not the UI thread.
         TimeProc = New TimeProcDelegate(AddressOf xPingInterval)
-        ' This is a periodic event every 1 ms at 1 ms resolution; the last argument 1 selects
-        ' TIME_PERIODIC.
-        gIntTimerID = timeSetEvent(1, 1, TimeProc, 0, 1)
+        ' This is a periodic event every 1 ms at 1 ms resolution.
+        gIntTimerID = timeSetEvent(1, 1, TimeProc, 0, TIME_PERIODIC)
 
         cmdStop.Enabled = True
 
