@@ -543,13 +543,11 @@ Partial Public Class EllaTia
         Dim LineArray() As String
         Dim ItemArray() As String
         Dim sharp1 As Integer
-        Dim Skipk As Boolean
         Dim ie As DataGridViewCellEventArgs
 
         CellXstart = PingParamList.CurrentCellAddress.X
         CellYstart = PingParamList.CurrentCellAddress.Y
 
-        Skipk = False
         Select Case e.KeyCode
             Case Keys.Enter
                 If CellXstart = ListCol.Destination Then

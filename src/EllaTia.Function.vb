@@ -45,9 +45,8 @@ Partial Public Class EllaTia
 
     Private Sub xParamSet()
 
-        Dim I, K As Integer
+        Dim I As Integer
         Dim J As String
-        Dim L As Integer
         Dim PingMessage As String
 
         Dim BufferList() As Byte
@@ -388,7 +387,7 @@ Partial Public Class EllaTia
         Dim Checked As CheckState
         Dim J As String
         Dim L As Integer
-        Dim I, K, M As Integer
+        Dim I, K As Integer
         Dim DataCount As Integer
         Dim Linedata() As String
         Dim DataFields() As String
