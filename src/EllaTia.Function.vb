@@ -54,7 +54,7 @@ Partial Public Class EllaTia
         Dim PingMessage32 As String = "EllaTia "
         Dim SendBuffers As Integer = 0
         ' The loop runs Params + 1 times on top of the first copy, so the filler holds Params + 2
-        ' eight-character words. With MTU 1500 that is 179 + 2 = 181 words, or 1448 characters.
+        ' eight-character words. With MTU 1518 that is 181 + 2 = 183 words, or 1464 characters.
         Dim Params As Integer = (MTU - 64) \ 8
         For I = SendBuffers To Params
             PingMessage32 = PingMessage32 & "EllaTia "
