@@ -537,13 +537,10 @@ Partial Public Class EllaTia
             If PingLogCount(Channel) < ReplyData.Number Then
                 PingLogCount(Channel) = ReplyData.Number
             End If
-        End SyncLock
 
-
-        'リストの監視処理:NG状態検知処理 リスト色変更
-        ' Replies of one channel can finish together, so the worst result is compared and set
-        ' under the lock.
-        SyncLock (SyncLockObj2)
+            'リストの監視処理:NG状態検知処理 リスト色変更
+            ' Replies of one channel can finish together, so the worst result is compared and set
+            ' under the same lock.
             If PingLog(Channel, 0).OkNG < PingLog(Channel, Number).OkNG Then
                 PingLog(Channel, 0).OkNG = PingLog(Channel, Number).OkNG
                 ' RunWorkerAsync is called from the timer callback, not the UI thread, so this
